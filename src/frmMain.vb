@@ -145,7 +145,7 @@ Public Class frmMain
     ' This function updates the ip on your domain to the ip which sent the request to http://www.dnsdynamic.org
     Private Sub DNSupdate(ByVal strEmail As String, ByVal strPass As String, ByVal strDomain As String)
         ' Create the url and variables we need
-        Dim strURL As String = "https://www.dnsdynamic.org/api/?hostname=" & strDomain
+        Dim strURL As String = My.Settings.UpdateUrl & strDomain
         Dim client As New WebClient
 
         ' Put the users email and password in the format for the header

@@ -52,6 +52,15 @@ Namespace My
                 Me("Domain") = value
             End Set
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.dnsdynamic.org/api/?hostname=")> _
+        Public ReadOnly Property UpdateUrl() As String
+            Get
+                Return CType(Me("UpdateUrl"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
