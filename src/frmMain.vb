@@ -187,11 +187,16 @@ Public Class frmMain
 
             ' Just in case there is an error try again
         Catch ex As Exception
+        End Try
+
+        ' strDetres is still Nothing when the request failed. The retry is made outside the Catch,
+        ' where an abort from Stop is not held back.
+        If strDetres Is Nothing Then
             Thread.Sleep(2000)
             ' A failed request waits two seconds and calls this sub again with the same details,
             ' so it keeps retrying until a request gets a reply or the thread is aborted.
             DNSupdate(strEmail, strPass, strDomain)
-        End Try
+        End If
 
     End Sub
 
