@@ -8,10 +8,13 @@ Public Class frmMain
     Dim ThreadDNS As Thread
 
     Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
-        ' Calls the sub Poll as seperate thread
+        ' Abort the thread of an earlier Start, so that only one thread polls and Stop can end it
+        If ThreadDNS IsNot Nothing Then ThreadDNS.Abort()
+
+        ' Calls the sub Poll as seperate thread, in the background so that it ends when the form
+        ' closes
         ThreadDNS = New Thread(AddressOf Poll)
-        ' Each Start click makes a new thread and replaces ThreadDNS, so Stop can only abort the
-        ' most recent one.
+        ThreadDNS.IsBackground = True
         ThreadDNS.Start()
 
         ' Show the running label

@@ -138,6 +138,8 @@ Public Class JobTests
     <Fact>
     Public Sub Job6StopHidesTheLabelAndEndsTheUpdates()
         form.btnStart.PerformClick()
+        ' A second Start leaves one polling thread, which Stop ends
+        form.btnStart.PerformClick()
         WaitFor(Function() False, 1)
         form.btnStop.PerformClick()
         Assert.False(form.lblRunning.Visible)
