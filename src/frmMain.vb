@@ -73,21 +73,21 @@ Public Class frmMain
             ' reached when a field is blank.
             MsgBox("Error you must supply your DNSdynamic Email Address")
             stopRunning()
-            ThreadDNS.Abort()
+            Thread.CurrentThread.Abort()
         End If
 
         ' If  Password is blank bring up this dialogue
         If txtPass.Text = "" Then
             MsgBox("Error you must supply your DNSdynamic Password")
             stopRunning()
-            ThreadDNS.Abort()
+            Thread.CurrentThread.Abort()
         End If
 
         ' If  Domain is blank bring up this dialogue
         If txtDomain.Text = "" Then
             MsgBox("Error you must supply your DNSdynamic Domain")
             stopRunning()
-            ThreadDNS.Abort()
+            Thread.CurrentThread.Abort()
         End If
 
         ' If Save is enabled, save the details
