@@ -149,57 +149,59 @@ Public Class frmMain
     Private Sub DNSupdate(ByVal strEmail As String, ByVal strPass As String, ByVal strDomain As String)
         ' Create the url and variables we need
         Dim strURL As String = My.Settings.UpdateUrl & strDomain
-        Dim client As New WebClient
-
-        ' Put the users email and password in the format for the header
-        Dim authInfo As String = strEmail & ":" & strPass
-
-        ' Base 64 encode it ready for the header
-        authInfo = Convert.ToBase64String(Encoding.Default.GetBytes(authInfo))
-
         Dim strDetres As String
 
-        ' Add the basic authentication header with the Base 64 ecnoded email and password
-        client.Headers.Set("Authorization", "Basic " + authInfo)
+        ' Each try makes a new client, as a request clears the client's User-Agent header
+        Do
+            Dim client As New WebClient
 
-        ' Set the user agent header so that it drops into the admin script
-        client.Headers.Add("User-Agent: WinDNSdynamic v0.1")
+            ' Put the users email and password in the format for the header
+            Dim authInfo As String = strEmail & ":" & strPass
 
-        ' Try the request, otherwise try again
-        Try
-            ' Save the resuts in strDetres
-            strDetres = client.DownloadString(strURL)
+            ' Base 64 encode it ready for the header
+            authInfo = Convert.ToBase64String(Encoding.Default.GetBytes(authInfo))
 
-            ' If the string returned is 'badauth' then the email address or password are wrong
-            If strDetres = "badauth" & vbLf Then
-                ' The replies are compared with a trailing line feed, so each message shows only
-                ' when the body is exactly that word plus vbLf. Any other reply, including a
-                ' successful update, shows nothing.
-                MsgBox("Error your Email address or Password is invalid")
+            ' Add the basic authentication header with the Base 64 ecnoded email and password
+            client.Headers.Set("Authorization", "Basic " + authInfo)
+
+            ' Set the user agent header so that it drops into the admin script
+            client.Headers.Add("User-Agent: WinDNSdynamic v0.1")
+
+            ' Try the request, otherwise try again
+            Try
+                ' Save the resuts in strDetres
+                strDetres = client.DownloadString(strURL)
+
+                ' If the string returned is 'badauth' then the email address or password are wrong
+                If strDetres = "badauth" & vbLf Then
+                    ' The replies are compared with a trailing line feed, so each message shows only
+                    ' when the body is exactly that word plus vbLf. Any other reply, including a
+                    ' successful update, shows nothing.
+                    MsgBox("Error your Email address or Password is invalid")
+                End If
+
+                ' If the string returned is 'nohost' the domain is wrong
+                If strDetres = "nohost" & vbLf Then
+                    MsgBox("Error the domain you supplied is not registered to your account")
+                End If
+
+                ' If the string returned is 'dnserr' there was an error contacting the dns server
+                If strDetres = "dnserr" & vbLf Then
+                    MsgBox("An unknown Error has occurred!")
+                End If
+
+                ' Just in case there is an error try again
+            Catch ex As Exception
+            End Try
+
+            ' strDetres is still Nothing when the request failed. The wait is made outside the Catch,
+            ' where an abort from Stop is not held back.
+            If strDetres Is Nothing Then
+                ' A failed request waits two seconds and is sent again, so it keeps retrying until a
+                ' request gets a reply or the thread is aborted.
+                Thread.Sleep(2000)
             End If
-
-            ' If the string returned is 'nohost' the domain is wrong
-            If strDetres = "nohost" & vbLf Then
-                MsgBox("Error the domain you supplied is not registered to your account")
-            End If
-
-            ' If the string returned is 'dnserr' there was an error contacting the dns server
-            If strDetres = "dnserr" & vbLf Then
-                MsgBox("An unknown Error has occurred!")
-            End If
-
-            ' Just in case there is an error try again
-        Catch ex As Exception
-        End Try
-
-        ' strDetres is still Nothing when the request failed. The retry is made outside the Catch,
-        ' where an abort from Stop is not held back.
-        If strDetres Is Nothing Then
-            Thread.Sleep(2000)
-            ' A failed request waits two seconds and calls this sub again with the same details,
-            ' so it keeps retrying until a request gets a reply or the thread is aborted.
-            DNSupdate(strEmail, strPass, strDomain)
-        End If
+        Loop While strDetres Is Nothing
 
     End Sub
 

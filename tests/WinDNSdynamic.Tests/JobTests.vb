@@ -133,6 +133,7 @@ Public Class JobTests
         WaitFor(Function() False, 3)
         StartStub("records.txt")
         Assert.True(WaitFor(Function() requests.Count > 0, 10))
+        Assert.Equal("myhost.example.com me@example.com good 127.0.0.1 (WinDNSdynamic v0.1)", requests(0))
     End Sub
 
     <Fact>
