@@ -151,15 +151,15 @@ Public Class frmMain
         Dim strURL As String = My.Settings.UpdateUrl & strDomain
         Dim strDetres As String
 
+        ' Put the users email and password in the format for the header
+        Dim authInfo As String = strEmail & ":" & strPass
+
+        ' Base 64 encode it ready for the header
+        authInfo = Convert.ToBase64String(Encoding.Default.GetBytes(authInfo))
+
         ' Each try makes a new client, as a request clears the client's User-Agent header
         Do
             Dim client As New WebClient
-
-            ' Put the users email and password in the format for the header
-            Dim authInfo As String = strEmail & ":" & strPass
-
-            ' Base 64 encode it ready for the header
-            authInfo = Convert.ToBase64String(Encoding.Default.GetBytes(authInfo))
 
             ' Add the basic authentication header with the Base 64 ecnoded email and password
             client.Headers.Set("Authorization", "Basic " + authInfo)
