@@ -22,7 +22,7 @@ Public Class frmMain
     End Sub
 
     ' This sub is caused when the form loads up
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Hide the running label
         lblRunning.Visible = False
 
