@@ -137,11 +137,11 @@ Public Class frmMain
     End Sub
 
     ' Saving the details to a file
-    Private Sub saveCreds(ByVal strEmail As String, ByVal strPass As String, ByVal strDomains As String)
+    Private Sub saveCreds(ByVal strEmail As String, ByVal strPass As String, ByVal strDomain As String)
         ' Set and save the settings
         My.Settings.Email = strEmail
         My.Settings.Pass = strPass
-        My.Settings.Domain = strDomains
+        My.Settings.Domain = strDomain
         My.Settings.Save()
     End Sub
 
