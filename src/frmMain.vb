@@ -149,7 +149,7 @@ Public Class frmMain
     Private Sub DNSupdate(ByVal strEmail As String, ByVal strPass As String, ByVal strDomain As String)
         ' Create the url and variables we need
         Dim strURL As String = My.Settings.UpdateUrl & strDomain
-        Dim strDetres As String
+        Dim strResult As String
 
         ' Put the users email and password in the format for the header
         Dim authInfo As String = strEmail & ":" & strPass
@@ -169,11 +169,11 @@ Public Class frmMain
 
             ' Try the request, otherwise try again
             Try
-                ' Save the resuts in strDetres
-                strDetres = client.DownloadString(strURL)
+                ' Save the resuts in strResult
+                strResult = client.DownloadString(strURL)
 
                 ' If the string returned is 'badauth' then the email address or password are wrong
-                If strDetres = "badauth" & vbLf Then
+                If strResult = "badauth" & vbLf Then
                     ' The replies are compared with a trailing line feed, so each message shows only
                     ' when the body is exactly that word plus vbLf. Any other reply, including a
                     ' successful update, shows nothing.
@@ -181,12 +181,12 @@ Public Class frmMain
                 End If
 
                 ' If the string returned is 'nohost' the domain is wrong
-                If strDetres = "nohost" & vbLf Then
+                If strResult = "nohost" & vbLf Then
                     MsgBox("Error the domain you supplied is not registered to your account")
                 End If
 
                 ' If the string returned is 'dnserr' there was an error contacting the dns server
-                If strDetres = "dnserr" & vbLf Then
+                If strResult = "dnserr" & vbLf Then
                     MsgBox("An unknown Error has occurred!")
                 End If
 
@@ -194,14 +194,14 @@ Public Class frmMain
             Catch ex As Exception
             End Try
 
-            ' strDetres is still Nothing when the request failed. The wait is made outside the Catch,
+            ' strResult is still Nothing when the request failed. The wait is made outside the Catch,
             ' where an abort from Stop is not held back.
-            If strDetres Is Nothing Then
+            If strResult Is Nothing Then
                 ' A failed request waits two seconds and is sent again, so it keeps retrying until a
                 ' request gets a reply or the thread is aborted.
                 Thread.Sleep(2000)
             End If
-        Loop While strDetres Is Nothing
+        Loop While strResult Is Nothing
 
     End Sub
 
