@@ -99,7 +99,7 @@ Public Class frmMain
 
 
         ' Loop forever
-        While (1)
+        While True
             ' Show the running label
             showRunning()
 
@@ -219,6 +219,6 @@ Public Class frmMain
         Me.Show()
         ' Setting Normal raises Resize again, but that only hides a minimised form, so the form
         ' stays shown.
-        Me.WindowState() = FormWindowState.Normal
+        Me.WindowState = FormWindowState.Normal
     End Sub
 End Class
