@@ -149,7 +149,7 @@ Public Class frmMain
     Private Sub DNSupdate(ByVal strEmail As String, ByVal strPass As String, ByVal strDomain As String)
         ' Create the url and variables we need
         Dim strURL As String = My.Settings.UpdateUrl & strDomain
-        Dim strResult As String
+        Dim strResult As String = Nothing
 
         ' Put the users email and password in the format for the header
         Dim authInfo As String = strEmail & ":" & strPass
