@@ -1,6 +1,6 @@
-' One test a job of WinDNSdynamic, through the form as My.Application makes it, with the stand-in of stubs/
-' as the update service
-Public Class JobTests
+' One test for each thing WinDNSdynamic does, through the form as My.Application makes it, with the stand-in
+' of stubs/ as the update service
+Public Class frmMainTests
     Implements IDisposable
 
     Private Const Prefix As String = "http://127.0.0.1:8246/api/"
@@ -69,7 +69,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job1StartFillsInSavedDetails()
+    Public Sub StartFillsInSavedDetails()
         Assert.Equal("me@example.com", form.txtEmail.Text)
         Assert.Equal("secret", form.txtPass.Text)
         Assert.Equal("myhost.example.com", form.txtDomain.Text)
@@ -78,7 +78,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job2BlankFieldShowsItsErrorAndSendsNothing()
+    Public Sub BlankFieldShowsItsErrorAndSendsNothing()
         StartStub("records.txt")
         Dim fields = {form.txtEmail, form.txtPass, form.txtDomain}
         Dim names = {"Email Address", "Password", "Domain"}
@@ -96,7 +96,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job3StartSavesDetailsAndUpdatesTheHost()
+    Public Sub StartSavesDetailsAndUpdatesTheHost()
         WinDNSdynamic.My.Settings.Email = ""
         WinDNSdynamic.My.Settings.Save()
         StartStub("records.txt")
@@ -112,7 +112,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job4ErrorAnswersShowTheirMessages()
+    Public Sub ErrorAnswersShowTheirMessages()
         StartStub(Path.Combine("missing", "records.txt"))
         For Each answer In {({"wrong", "myhost.example.com", "Error your Email address or Password is invalid"}),
                             ({"secret", "nohost.example.com", "Error the domain you supplied is not registered to your account"}),
@@ -128,7 +128,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job5UnreachableServiceIsTriedAgain()
+    Public Sub UnreachableServiceIsTriedAgain()
         form.btnStart.PerformClick()
         WaitFor(Function() False, 3)
         StartStub("records.txt")
@@ -137,7 +137,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job6StopHidesTheLabelAndEndsTheUpdates()
+    Public Sub StopHidesTheLabelAndEndsTheUpdates()
         form.btnStart.PerformClick()
         ' A second Start leaves one polling thread, which Stop ends
         form.btnStart.PerformClick()
@@ -149,7 +149,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job7MinimisingHidesTheWindow()
+    Public Sub MinimisingHidesTheWindow()
         form.WindowState = FormWindowState.Minimized
         Assert.True(WaitFor(Function() Not form.Visible, 10))
     End Sub
